@@ -256,6 +256,7 @@ Partial Class Frm_Commande_DCC
         Me.Panel19.Controls.Add(Me.Lbl_Numero_Port_DCC)
         Me.Panel19.Controls.Add(Me.Label3)
         Me.Panel19.Controls.Add(Me.Btn_Ouverture_Port)
+        Me.Panel19.Dock = System.Windows.Forms.DockStyle.Top
         Me.Panel19.Location = New System.Drawing.Point(0, 23)
         Me.Panel19.Name = "Panel19"
         Me.Panel19.Size = New System.Drawing.Size(873, 81)
