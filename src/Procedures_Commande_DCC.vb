@@ -1623,12 +1623,12 @@ traite_ERR:
     End Sub
 
     ''' <summary>
-    ''' Splits a full file name at its last backslash. Chemin gets everything up to and including
-    ''' it; fich gets the rest without its last four characters (a dot and a three-letter
+    ''' Splits a full file name at its last backslash or slash. Chemin gets everything up to and
+    ''' including it; fich gets the rest without its last four characters (a dot and a three-letter
     ''' extension). Example: "C:\Trains\Def_Machines.CFG" gives "C:\Trains\" and "Def_Machines".
-    ''' With no backslash, both outputs keep the values passed in. A folder path without a trailing
-    ''' backslash loses its last folder, which is read as the file name. Fewer than four characters
-    ''' after the backslash makes Left$ raise an error.
+    ''' With neither separator, both outputs keep the values passed in. A folder path without a
+    ''' trailing separator loses its last folder, which is read as the file name. Fewer than four
+    ''' characters after the separator makes Left$ raise an error.
     ''' </summary>
     Public Sub Extraction(ByVal Nom_Fichier As String, ByRef Chemin As String,
                         ByRef fich As String)
@@ -1644,7 +1644,7 @@ traite_ERR:
         Dim Lg As Integer
         Lg = Len(Nom_Fichier)
         For N = Lg To 1 Step -1
-            If Mid$(Nom_Fichier, N, 1) = "\" Then
+            If Mid$(Nom_Fichier, N, 1) = "\" Or Mid$(Nom_Fichier, N, 1) = "/" Then
                 Li = Mid$(Nom_Fichier, N + 1)
                 Exit For
             End If
