@@ -245,6 +245,8 @@ reponse:
         If Not (Mnu_Fichier_Traces_Erreur.Checked) Then
             Mnu_Fichier_Traces_Erreur.Checked = True
             Active_Trace_Erreur = 1
+            ' Main keeps its dated log open as file 2; it is closed before a new one is opened.
+            FileClose(2)
             Call Ouverture_Fichier_Erreurs(Fichier_Traces)
             Lbl_Erreur_Act.Text = "Erreurs activées"
 
