@@ -738,7 +738,7 @@ gestion_err:
             Convoi(Num_Objet).Vitesse = 96
         End If
         ' A group whose names are all empty stays 0 and is never sent. Otherwise it starts with
-        ' all functions off at its base value: 128 for FL-F4, 160 for F5-F8, 176 for F9-F12, 512
+        ' all functions off at its base value: 128 for FL-F4, 176 for F5-F8, 160 for F9-F12, 512
         ' for F13-F20 and 1024 for F21-F28. Multi_Fonction_DCC_B adds the function bits to the
         ' same bases.
         If Def_Machine(Num_Objet).Fonc(0) = "" And _
@@ -756,7 +756,7 @@ gestion_err:
             Def_Machine(Num_Objet).Fonc(8) = "" Then
             Convoi(Num_Objet).fonct_2 = 0
         Else
-            Convoi(Num_Objet).fonct_2 = 128 + 32
+            Convoi(Num_Objet).fonct_2 = 128 + 32 + 16
         End If
         If Def_Machine(Num_Objet).Fonc(9) = "" And _
             Def_Machine(Num_Objet).Fonc(10) = "" And _
@@ -764,7 +764,7 @@ gestion_err:
             Def_Machine(Num_Objet).Fonc(12) = "" Then
             Convoi(Num_Objet).fonct_3 = 0
         Else
-            Convoi(Num_Objet).fonct_3 = 128 + 32 + 16
+            Convoi(Num_Objet).fonct_3 = 128 + 32
         End If
         If Def_Machine(Num_Objet).Fonc(13) = "" And _
             Def_Machine(Num_Objet).Fonc(14) = "" And _
@@ -1335,14 +1335,14 @@ traite_ERR:
             End If
             Dim Num_octet As Byte
             Valeur_octet(Num_octet)
-            If Convoi(Num_Machine).fonct_2 <> Num_octet + 128 + 32 Then
+            If Convoi(Num_Machine).fonct_2 <> Num_octet + 128 + 32 + 16 Then
                 If Active_Trace_Emission > 2 Then
                     Sub1 = "Procedure_Commande_DCC. Sub Multi_fonction_DCC_B :"
                     Lib1 = "Modification fonction machine " + Def_Machine(Num_Machine).nom + _
                             "   F5 à F8 = " + Convoi(Num_Machine).fonct_2.ToString
                     Messages_Trace(1, Sub1, Lib1)
                 End If
-                Convoi(Num_Machine).fonct_2 = Num_octet + 128 + 32
+                Convoi(Num_Machine).fonct_2 = Num_octet + 128 + 32 + 16
                 Ind = 3
             End If
         End If
@@ -1374,14 +1374,14 @@ traite_ERR:
             End If
             Dim Num_octet As Byte
             Valeur_octet(Num_octet)
-            If Convoi(Num_Machine).fonct_3 <> Num_octet + 128 + 32 + 16 Then
+            If Convoi(Num_Machine).fonct_3 <> Num_octet + 128 + 32 Then
                 If Active_Trace_Emission > 2 Then
                     Sub1 = "Procedure_Commande_DCC. Sub Multi_fonction_DCC_B :"
                     Lib1 = "Modification fonction machine " + Def_Machine(Num_Machine).nom + _
                             "   F9 à F12 = " + Convoi(Num_Machine).fonct_3.ToString
                     Messages_Trace(1, Sub1, Lib1)
                 End If
-                Convoi(Num_Machine).fonct_3 = Num_octet + 128 + 32 + 16
+                Convoi(Num_Machine).fonct_3 = Num_octet + 128 + 32
                 Ind = 4
             End If
         End If
