@@ -1,0 +1,89 @@
+' Start-up, port search, Démarrer and ARRET D'URGENCE, and a panel's speed reaching the SPROG
+' stand-in.
+Public Class Tests_Sprog
+
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub Main_lit_ini_et_machines_et_ouvre_le_port(ByVal Bloc_Programme As Boolean)
+        Demarre(Bloc_Programme:=Bloc_Programme)
+        Sur_IHM(Sub()
+                    Assert.Equal(If(Bloc_Programme, "/bin/true", ""), Programme_Config)
+                    Assert.Equal(3, Nb_Machine)
+                    Assert.Equal({"BB 9200", "CC 72000", "030 T"}, {Def_Machine(1).nom, Def_Machine(2).nom, Def_Machine(3).nom})
+                    Assert.Equal("Sifflet", Def_Machine(3).Fonc(8))
+                    Assert.Equal("F28", Def_Machine(2).Fonc(28))
+                    ' Start values: 96 at 14/28 steps, 128 at 128 steps; a group with no names stays 0.
+                    Assert.Equal({96, 128, 176, 0}, {Convoi(1).Vitesse, Convoi(1).fonct_1, Convoi(1).fonct_2, Convoi(1).fonct_3})
+                    Assert.Equal({128, 0, 160, 512, 1024}, {Convoi(2).Vitesse, Convoi(2).fonct_1, Convoi(2).fonct_3, Convoi(2).fonct_4, Convoi(2).fonct_5})
+                    Assert.Equal({4, 4}, {CInt(Num_Port_DCC), CInt(Num_Port)})
+                    Assert.Equal("S", Type_Port)
+                    Assert.True(Frm_Commande_DCC.MScomm1.IsOpen)
+                    Assert.Equal("COM4", Frm_Commande_DCC.MScomm1.PortName)
+                    Assert.Equal("Port DCC ouvert mode SPROG", Frm_Commande_DCC.Lbl_Resultat.Text)
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Recherche_du_port_trouve_le_SPROG_ou_signale_un_port_non_connecte()
+        Demarre()
+        Dim Textes As New List(Of String)
+        Sur_IHM(Sub()
+                    Frm_Commande_DCC.MScomm1.Close()
+                    Dim Num As Byte = 0
+                    Cherche_Port_DCC(Num)
+                    Assert.Equal(4, CInt(Num))
+                    Assert.True(Frm_Commande_DCC.MScomm1.IsOpen)
+                    Assert.Equal("COM4", Port_DCC)
+                    AddHandler Frm_Commande_DCC.Lbl_Resultat.TextChanged, Sub() Textes.Add(Frm_Commande_DCC.Lbl_Resultat.Text)
+                End Sub)
+        Dim Boites As List(Of String) = Avec_Boites(Sub()
+                                                        Dim Num As Byte = 9
+                                                        Cherche_Port_DCC(Num)
+                                                        Assert.Equal(0, CInt(Num))
+                                                    End Sub)
+        Assert.Equal({"RECHERCHE PORT DE COMMANDE DCC"}, Boites)
+        Assert.Contains("Port non connecté", Textes)
+    End Sub
+
+    <Fact>
+    Public Sub Demarrer_alimente_la_voie_et_arret_d_urgence_la_coupe()
+        Demarre()
+        Sur_IHM(Sub()
+                    Dim Courant As Integer
+                    Demarre_Emission_Trame()
+                    Assert.Equal(1, CInt(Emission))
+                    ' One locomotive running at speed 20 of 28, the others stopped.
+                    For I As Integer = 1 To Nb_Machine
+                        Init_Convoi(I)
+                        If I = 1 Then Convoi(I).Vitesse = 96 + 20
+                        Emission_Trames_Sprog(I, 1)
+                    Next
+                    Calcul_Courant_Alim(Courant)
+                    Assert.InRange(Courant, 10, 499)
+                    Assert.Equal(Courant & " mA", Frm_Commande_DCC.Lbl_Courant.Text)
+                    Assert.Equal(Color.Lime, Frm_Commande_DCC.Lbl_Courant.BackColor)
+                    Fin_emission_trames()
+                    Assert.Equal(0, CInt(Emission))
+                    Calcul_Courant_Alim(Courant)
+                    Assert.Equal(0, Courant)
+                    Assert.Equal(Color.White, Frm_Commande_DCC.Lbl_Courant.BackColor)
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Vitesse_du_panneau_arrive_au_SPROG_pendant_l_emission()
+        Demarre()
+        Dim Depuis As Integer = Journal_Sprog().Length
+        Sur_IHM(Sub()
+                    Demarre_Emission_Trame()
+                    Dim Panneau As Frm_Panneau_Commande_DCC = Feuilles_Commande(1)
+                    Panneau.Btn_Sel_Click(Nothing, EventArgs.Empty)
+                    Panneau.Liste_Machine.SelectedIndex = 0
+                    ' The bar is inverted: 28 - 16 is speed 12.
+                    Panneau.Vsb_Reg_Vitesse.Value = 16
+                End Sub)
+        Assert.True(Sprog_Affiche(Depuis, "Adresse 3: vitesse 12 avant (28 crans)"), Journal_Sprog().Substring(Depuis))
+        Sur_IHM(Sub() Fin_emission_trames())
+    End Sub
+End Class
