@@ -116,7 +116,9 @@ Module Outils
                     ChDir(Dossier)
                     Enreg = 0
                     Programme_Config = ""
-                    Main()
+                    ' The first start shows the main window, whose Load runs Main as the program
+                    ' does; later ones run Main again on the same window.
+                    If Frm_Commande_DCC.Visible Then Main() Else Frm_Commande_DCC.Show()
                 End Sub)
     End Sub
 End Module
