@@ -2239,6 +2239,7 @@ charge_Def_Machine_err:
                     Exit Sub
                 End If
             End If
+            FileClose(5)
         End If
         Exit Sub
 

@@ -47,6 +47,20 @@ Public Class Tests_Fichiers
                 End Sub)
     End Sub
 
+    <Fact>
+    Public Sub Sauve_Machine_sans_machine_ne_laisse_pas_le_fichier_ouvert()
+        Demarre()
+        Dim Vide As String = Path.Combine(Dossier, "Vide.CFG")
+        File.WriteAllText(Vide, "")
+        Assert.Empty(Avec_Boites(Sub()
+                                     Nb_Machine = 0
+                                     Sauve_Machine(Vide)
+                                     Nb_Machine = 3
+                                     Sauve_Machine(Vide)
+                                 End Sub))
+        Assert.Contains("BB 9200", File.ReadAllText(Vide))
+    End Sub
+
     Private Function Nouveau_Fichier(ByVal Avant As String(), ByVal Motif As String) As String
         Dim Nouveaux As String() = Directory.GetFiles(Path.Combine(Dossier, "Traces"), Motif).Except(Avant).ToArray()
         Assert.Single(Nouveaux)
