@@ -26,7 +26,7 @@ Public Class Tests_Regles
 
     <Fact>
     Public Sub Prepare_Emission_DCC_saute_les_groupes_vides()
-        ReDim Def_Machine(1)
+        ReDim Def_Machine(10)
         Def_Machine(1).cran = 28
         ReDim Convoi(1)
         Convoi(1) = New convoi_mouvement With {.Adresse = 3, .Vitesse = 96, .fonct_1 = 128, .fonct_4 = 512}
@@ -38,7 +38,7 @@ Public Class Tests_Regles
 
     <Fact>
     Public Sub Octet_Vitesse_sens_et_vitesse_selon_les_crans()
-        ReDim Def_Machine(1)
+        ReDim Def_Machine(10)
         ReDim Convoi(1)
         Def_Machine(1).cran = 28
         Octet_Vitesse(10, 1, 1)
@@ -55,7 +55,7 @@ Public Class Tests_Regles
 
     <Fact>
     Public Sub Init_Convoi_et_Multi_Fonction_DCC_B_bases_et_bits_des_groupes()
-        ReDim Def_Machine(1)
+        ReDim Def_Machine(10)
         Def_Machine(1).Num_Fonction(0, "FL")
         Def_Machine(1).Num_Fonction(6, "F6")
         Def_Machine(1).Num_Fonction(20, "F20")
