@@ -442,9 +442,6 @@ gestion_err:
             ' port. It is restarted afterwards with its 2-second interval.
             Frm_Commande_DCC.Timer_Emission_SPROG.Stop()
             Prepare_Emission_DCC(Num, Nb)
-            ' These line positions hold only when every function group before the chosen one is
-            ' nonzero. Prepare_Emission_DCC skips zero groups, which shifts the later lines up.
-            ' Example: with fonct_1 at 0, the fonct_2 line is at 5, not 6.
             If Commande_Modif = 1 Then
                 Dep = 1
                 Temporisation = 4
@@ -469,6 +466,13 @@ gestion_err:
                 Dep = 9
                 Temporisation = 9
             End If
+            ' Prepare_Emission_DCC queues no line for a zero group, so the chosen group's line
+            ' comes one place earlier for each zero group before it.
+            If Commande_Modif > 2 And Convoi(Num).fonct_1 = 0 Then Dep = Dep - 1
+            If Commande_Modif > 3 And Convoi(Num).fonct_2 = 0 Then Dep = Dep - 1
+            If Commande_Modif > 4 And Convoi(Num).fonct_3 = 0 Then Dep = Dep - 1
+            If Commande_Modif > 5 And Convoi(Num).fonct_4 = 0 Then Dep = Dep - 1
+            If Commande_Modif > 1 Then Temporisation = Dep
 
             'Pour machine ou section
             For L = Dep To Temporisation

@@ -86,4 +86,20 @@ Public Class Tests_Sprog
         Assert.True(Sprog_Affiche(Depuis, "Adresse 3: vitesse 12 avant (28 crans)"), Journal_Sprog().Substring(Depuis))
         Sur_IHM(Sub() Fin_emission_trames())
     End Sub
+
+    <Fact>
+    Public Sub Fonction_apres_un_groupe_sans_nom_arrive_au_SPROG()
+        Demarre()
+        Dim Depuis As Integer = Journal_Sprog().Length
+        Sur_IHM(Sub()
+                    Demarre_Emission_Trame()
+                    Dim Panneau As Frm_Panneau_Commande_DCC = Feuilles_Commande(1)
+                    Panneau.Btn_Sel_Click(Nothing, EventArgs.Empty)
+                    ' CC 72000 has no names in FL-F4 and F5-F8; its first box holds Cloche, F9.
+                    Panneau.Liste_Machine.SelectedIndex = 1
+                    Panneau.Chk_FL.Checked = True
+                End Sub)
+        Assert.True(Sprog_Affiche(Depuis, "Adresse 1000: F9=1 F10=0 F11=0 F12=0"), Journal_Sprog().Substring(Depuis))
+        Sur_IHM(Sub() Fin_emission_trames())
+    End Sub
 End Class
