@@ -71,35 +71,33 @@ Public Class Tests_Sprog
                 End Sub)
     End Sub
 
-    <Fact>
-    Public Sub Vitesse_du_panneau_arrive_au_SPROG_pendant_l_emission()
+    ''' <summary>
+    ''' During emission, puts machine Index of the list on panel 1, runs Geste on that panel, and
+    ''' checks that the stand-in prints Ligne.
+    ''' </summary>
+    Private Sub Panneau_arrive_au_SPROG(ByVal Index As Integer, ByVal Geste As Action(Of Frm_Panneau_Commande_DCC), ByVal Ligne As String)
         Demarre()
         Dim Depuis As Integer = Journal_Sprog().Length
         Sur_IHM(Sub()
                     Demarre_Emission_Trame()
                     Dim Panneau As Frm_Panneau_Commande_DCC = Feuilles_Commande(1)
                     Panneau.Btn_Sel_Click(Nothing, EventArgs.Empty)
-                    Panneau.Liste_Machine.SelectedIndex = 0
-                    ' The bar is inverted: 28 - 16 is speed 12.
-                    Panneau.Vsb_Reg_Vitesse.Value = 16
+                    Panneau.Liste_Machine.SelectedIndex = Index
+                    Geste(Panneau)
                 End Sub)
-        Assert.True(Sprog_Affiche(Depuis, "Adresse 3: vitesse 12 avant (28 crans)"), Journal_Sprog().Substring(Depuis))
+        Assert.True(Sprog_Affiche(Depuis, Ligne), Journal_Sprog().Substring(Depuis))
         Sur_IHM(Sub() Fin_emission_trames())
     End Sub
 
     <Fact>
+    Public Sub Vitesse_du_panneau_arrive_au_SPROG_pendant_l_emission()
+        ' The bar is inverted: 28 - 16 is speed 12.
+        Panneau_arrive_au_SPROG(0, Sub(Panneau) Panneau.Vsb_Reg_Vitesse.Value = 16, "Adresse 3: vitesse 12 avant (28 crans)")
+    End Sub
+
+    <Fact>
     Public Sub Fonction_apres_un_groupe_sans_nom_arrive_au_SPROG()
-        Demarre()
-        Dim Depuis As Integer = Journal_Sprog().Length
-        Sur_IHM(Sub()
-                    Demarre_Emission_Trame()
-                    Dim Panneau As Frm_Panneau_Commande_DCC = Feuilles_Commande(1)
-                    Panneau.Btn_Sel_Click(Nothing, EventArgs.Empty)
-                    ' CC 72000 has no names in FL-F4 and F5-F8; its first box holds Cloche, F9.
-                    Panneau.Liste_Machine.SelectedIndex = 1
-                    Panneau.Chk_FL.Checked = True
-                End Sub)
-        Assert.True(Sprog_Affiche(Depuis, "Adresse 1000: F9=1 F10=0 F11=0 F12=0"), Journal_Sprog().Substring(Depuis))
-        Sur_IHM(Sub() Fin_emission_trames())
+        ' CC 72000 has no names in FL-F4 and F5-F8; its first box holds Cloche, F9.
+        Panneau_arrive_au_SPROG(1, Sub(Panneau) Panneau.Chk_FL.Checked = True, "Adresse 1000: F9=1 F10=0 F11=0 F12=0")
     End Sub
 End Class
