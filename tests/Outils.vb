@@ -42,18 +42,19 @@ Module Outils
     End Sub
 
     ''' <summary>
-    ''' Runs Travail on the forms' thread, closing each message box it opens, and returns their
-    ''' titles in order.
+    ''' Runs Travail on the forms' thread, closing each message box or file dialog it opens (or
+    ''' clicking its button Bouton where it has one), and returns their titles in order.
     ''' </summary>
-    Public Function Avec_Boites(ByVal Travail As Action) As List(Of String)
+    Public Function Avec_Boites(ByVal Travail As Action, Optional ByVal Bouton As String = "") As List(Of String)
         Dim Titres As New List(Of String)
         Sur_IHM(Sub()
                     Dim Minuterie As New Timer With {.Interval = 100}
                     AddHandler Minuterie.Tick, Sub()
                                                    For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                                       If F.GetType().Name = "MessageBoxForm" Then
+                                                       If F.GetType().Name = "MessageBoxForm" Or F.GetType().Name = "DialogForm" Then
                                                            Titres.Add(F.Text)
-                                                           F.Close()
+                                                           Dim Choix As Button = F.Controls.OfType(Of Button).FirstOrDefault(Function(B) B.Text = Bouton)
+                                                           If Choix Is Nothing Then F.Close() Else Choix.PerformClick()
                                                        End If
                                                    Next
                                                End Sub
@@ -94,9 +95,10 @@ Module Outils
 
     ''' <summary>
     ''' Writes the start folder's ini (with or without the decoder programme block) and machines
-    ''' file, then runs the program's start-up routine.
+    ''' file, then runs the program's start-up routine, and returns the titles of the boxes it
+    ''' opened.
     ''' </summary>
-    Public Sub Demarre(Optional ByVal Ligne_Port As String = " 4S", Optional ByVal Bloc_Programme As Boolean = True)
+    Public Function Demarre(Optional ByVal Ligne_Port As String = " 4S", Optional ByVal Bloc_Programme As Boolean = True) As List(Of String)
         Sur_IHM(Sub()
                     If Frm_Commande_DCC.MScomm1.IsOpen Then Frm_Commande_DCC.MScomm1.Close()
                     ' The run-time keeps open files per assembly: these are the program's.
@@ -112,13 +114,13 @@ Module Outils
         If Bloc_Programme Then Ini &= "Répertoire du programme de configuration des décodeurs" & vbLf & "/bin/true" & vbLf & " " & vbLf
         Ini &= "Port de commande machine" & vbLf & Ligne_Port & vbLf & " " & vbLf
         File.WriteAllText(Path.Combine(Dossier, "Commande_Machine_DCC.ini"), Ini)
-        Sur_IHM(Sub()
-                    ChDir(Dossier)
-                    Enreg = 0
-                    Programme_Config = ""
-                    ' The first start shows the main window, whose Load runs Main as the program
-                    ' does; later ones run Main again on the same window.
-                    If Frm_Commande_DCC.Visible Then Main() Else Frm_Commande_DCC.Show()
-                End Sub)
-    End Sub
+        Return Avec_Boites(Sub()
+                               ChDir(Dossier)
+                               Enreg = 0
+                               Programme_Config = ""
+                               ' The first start shows the main window, whose Load runs Main as the
+                               ' program does; later ones run Main again on the same window.
+                               If Frm_Commande_DCC.Visible Then Main() Else Frm_Commande_DCC.Show()
+                           End Sub)
+    End Function
 End Module
