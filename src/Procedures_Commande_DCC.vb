@@ -186,7 +186,8 @@ Module Procedures_Commande_DCC
             If Type_Port = "S" Then
                 Frm_Commande_DCC.Lbl_Resultat.Text = "Port DCC ouvert mode SPROG"
             End If
-            Num_Port_DCC = Num_Port
+            ' The parameter hides the module's Num_Port_DCC, which Demarre_Emission_Trame reopens.
+            Variables_communes.Num_Port_DCC = Num_Port
             Port_DCC = "COM" & LTrim(Val(Num_Port_DCC))
             ' Enreg = 1 marks the settings as changed, so Sauve_Ini offers to save the port on
             ' exit.

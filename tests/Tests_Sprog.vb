@@ -47,6 +47,18 @@ Public Class Tests_Sprog
     End Sub
 
     <Fact>
+    Public Sub Le_port_que_trouve_la_recherche_sert_a_Demarrer()
+        ' There is no COM7: the start says so, then searches and finds COM4.
+        Assert.Contains("INITIALISATION", Demarre(" 7S"))
+        Assert.Empty(Avec_Boites(Sub()
+                                     Frm_Commande_DCC.MScomm1.Close()
+                                     Demarre_Emission_Trame()
+                                     Assert.Equal({"COM4", "1"}, {Frm_Commande_DCC.MScomm1.PortName, CStr(Emission)})
+                                     Fin_emission_trames()
+                                 End Sub))
+    End Sub
+
+    <Fact>
     Public Sub Demarrer_alimente_la_voie_et_arret_d_urgence_la_coupe()
         Demarre()
         Sur_IHM(Sub()
