@@ -108,6 +108,20 @@ Public Class Tests_Sprog
     End Sub
 
     <Fact>
+    Public Sub Programmation_decodeur_introuvable_rend_Demarrer()
+        Demarre()
+        Dim Depuis As Integer = Journal_Sprog().Length
+        Dim Boites As List(Of String) = Avec_Boites(Sub()
+                                                        Programme_Config = Path.Combine(Dossier, "absent")
+                                                        Frm_Commande_DCC.Mnu_Configuration_Programmation.PerformClick()
+                                                        Frm_Commande_DCC.Btn_Demarrer.PerformClick()
+                                                    End Sub)
+        Assert.Equal({"CENTRE DE PROGRAMMATION DCC", "DEFINITION DE L'APPLICATION DE PROGRAMMATION"}, Boites)
+        Assert.True(Sprog_Affiche(Depuis, "Voie alimentée"), Journal_Sprog().Substring(Depuis))
+        Sur_IHM(Sub() Fin_emission_trames())
+    End Sub
+
+    <Fact>
     Public Sub Fonction_apres_un_groupe_sans_nom_arrive_au_SPROG()
         ' CC 72000 has no names in FL-F4 and F5-F8; its first box holds Cloche, F9.
         Panneau_arrive_au_SPROG(1, Sub(Panneau) Panneau.Chk_FL.Checked = True, "Adresse 1000: F9=1 F10=0 F11=0 F12=0")
