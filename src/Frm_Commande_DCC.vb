@@ -642,9 +642,10 @@ Fin:
             .FileName = "Def_Machines"
             .Filter = "Fichiers Machine (*.CFG)|*.CFG"
 
-            .ShowDialog()
+            ' A cancelled dialog keeps the preset name, so its answer is what tells, and nothing
+            ' further is set up.
+            If .ShowDialog() <> DialogResult.OK Then Exit Sub
 
-            ' An empty name means the dialog was cancelled, and nothing further is set up.
             If Len(.FileName) = 0 Then Exit Sub
 
             Fichier_Cfg = .FileName

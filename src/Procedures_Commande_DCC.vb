@@ -2124,6 +2124,7 @@ charge_Def_Machine_err:
         Lib1 = "ERREUR " & Err.Description & " " _
             & Err.Number
         Messages_Trace(2, Sub1, Lib1)
+        FileClose(5)
     End Sub
     ''' <summary>
     ''' Rewrites the ini only when Enreg = 1 and the user answers Yes. The layout must match what

@@ -61,6 +61,28 @@ Public Class Tests_Fichiers
         Assert.Contains("BB 9200", File.ReadAllText(Vide))
     End Sub
 
+    <Fact>
+    Public Sub Un_fichier_machines_tronque_se_charge_puis_s_enregistre()
+        Demarre()
+        Dim Tronque As String = Path.Combine(Dossier, "Tronque.CFG")
+        File.WriteAllText(Tronque, "3" & vbLf & "" & vbLf & "28" & vbLf & "BB 9200" & vbLf & "200" & vbLf & "Phares,Klaxon" & vbLf)
+        ' The short comma line stops the loading with its one box; the save that follows has none.
+        Assert.Single(Avec_Boites(Sub()
+                                      Charge_Machine(Tronque)
+                                      Sauve_Machine(Tronque)
+                                  End Sub))
+        Assert.Contains("BB 9200" & vbLf & "200" & vbLf & "Phares,Klaxon,,,", File.ReadAllText(Tronque).Replace(vbCrLf, vbLf))
+    End Sub
+
+    <Fact>
+    Public Sub Nouveau_annule_garde_le_fichier_machines()
+        Demarre()
+        Dim Avant As String = ""
+        Sur_IHM(Sub() Avant = Fichier_Cfg)
+        Assert.Equal({"Ouvrir le fichier Machine"}, Avec_Boites(Sub() Frm_Commande_DCC.Mnu_Fichier_Nouveau.PerformClick()))
+        Sur_IHM(Sub() Assert.Equal(Avant, Fichier_Cfg))
+    End Sub
+
     Private Function Nouveau_Fichier(ByVal Avant As String(), ByVal Motif As String) As String
         Dim Nouveaux As String() = Directory.GetFiles(Path.Combine(Dossier, "Traces"), Motif).Except(Avant).ToArray()
         Assert.Single(Nouveaux)
