@@ -144,13 +144,12 @@ Public Class Frm_Machines
                             Convoi(Num).Adresse = Def_Machine(Num).Adresse
 
                             If Feuilles_Commande(sel_Num_control) IsNot Nothing Then
-                                ' Speed and direction are read back from Frm_Panneau_Commande_DCC,
-                                ' with the speed bar value's sign inverted; dir is 1 when
-                                ' Btr_Normal is checked.
-                                vitesse = -(Frm_Panneau_Commande_DCC.Vsb_Reg_Vitesse.Value - 0)
+                                ' Speed and direction are read back from the machine's own panel:
+                                ' the speed it shows, and dir is 1 when Btr_Normal is checked.
+                                vitesse = Val(Feuilles_Commande(sel_Num_control).Lbl_Aff_Vitesse.Text)
                                 'Ici inverse l'affichage entre vitesse avancée et recul
                                 dir = 0
-                                If Frm_Panneau_Commande_DCC.Btr_Normal.Checked = True Then
+                                If Feuilles_Commande(sel_Num_control).Btr_Normal.Checked = True Then
                                     dir = 1
                                 End If
                                 Call Octet_Vitesse(vitesse, Num, dir)
@@ -778,6 +777,8 @@ L0:
                 Def_Machine(num_item).Num_control = 200
             End If
             Mnu_Modifier.Enabled = True
+            Mnu_Nouvelle_Machine.Enabled = True
+            Mnu_Supprimer_Machine.Enabled = True
         End If
         Mnu_Fin_Saisie.Enabled = True
         Call Invalide_Txt_de_Saisie()

@@ -81,6 +81,7 @@ Public Class Frm_Panneau_Commande_DCC
         Dim Nouveau_num_machine As Integer = Liste_Machine.SelectedIndex + 1
         Dim Num_control As Integer = Def_Machine(Nouveau_num_machine).Num_control
         Dim Reponse As Integer
+        If Nouveau_num_machine = 0 Then Exit Sub
 
         'Test disponibilite de la machine 
         If Fonction = "init" Then
@@ -502,6 +503,8 @@ ERREUR: Select Case Err.Number
                 Resume Next
         End Select
 
+        ' Loading stops here, so the speed bars and direction buttons of every panel send again.
+        Charge = False
         MsgBox(Err.Description & " dans Panneau_Commande Liste_machine", 48, "ERREUR " & Err.Number)
         ' This is the same as testing Err.Number = 9, subscript out of range. In that case the
         ' panel is disposed.

@@ -715,7 +715,7 @@ gestion_err:
         Dim Resultat As String
 
         ' Emission is cleared first so the send loops stop at their next check, and "-" then cuts
-        ' track power. The port must still be open at this point.
+        ' track power. With the port closed, as when it was never opened, nothing is sent.
         Emission = 0
         Message = "-"
         If Active_Trace_Emission > 1 Then
@@ -725,7 +725,7 @@ gestion_err:
             Messages_Trace(1, Lib1, Lib2)
         End If
         Resultat = ""
-        Emission_Reception_SPROG(Message, Resultat, 100)
+        If Frm_Commande_DCC.MScomm1.IsOpen Then Emission_Reception_SPROG(Message, Resultat, 100)
         Frm_Commande_DCC.Timer_Emission_SPROG.Stop()
         Frm_Commande_DCC.Timer_Emission_SPROG.Enabled = False
     End Sub

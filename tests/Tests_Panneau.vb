@@ -34,6 +34,29 @@ Public Class Tests_Panneau
     End Sub
 
     <Fact>
+    Public Sub Panneau_sans_selection_ou_photo_illisible_reste_commandable()
+        Demarre()
+        Dim Photo As String = Path.Combine(Dossier, "texte.png")
+        File.WriteAllText(Photo, "pas une image")
+        Dim Panneau As Frm_Panneau_Commande_DCC = Nothing
+        Sur_IHM(Sub()
+                    Panneau = Feuilles_Commande(1)
+                    Panneau.Btn_Sel.PerformClick()
+                    Panneau.Liste_Machine.SelectedIndex = 1
+                    Def_Machine(3).Chemin_Photo = Photo
+                End Sub)
+        ' A list with no selection (as Sel leaves it once emptied) keeps the panel's machine.
+        Assert.Empty(Avec_Boites(Sub() Panneau.Liste_Machine.SelectedIndex = -1))
+        Sur_IHM(Sub() Assert.Equal({"2", "1"}, {Panneau.Lbl_Num_Machine.Text, CStr(Def_Machine(2).Num_control)}))
+        ' A photo that is no image stops the loading with a box, and the bar still drives 030 T.
+        Assert.Single(Avec_Boites(Sub() Panneau.Liste_Machine.SelectedIndex = 2))
+        Sur_IHM(Sub()
+                    Panneau.Vsb_Reg_Vitesse.Value = 4
+                    Assert.Equal({"10", "3"}, {Panneau.Lbl_Aff_Vitesse.Text, CStr(Modif)})
+                End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Modifier_une_machine_hors_panneau_enregistre_ses_valeurs()
         Demarre()
         Dim Photo As String = Path.Combine(Dossier, "photo.png")
@@ -55,18 +78,50 @@ Public Class Tests_Panneau
                     Fenetre.Btn_Valide.PerformClick()
                     Assert.Equal({"030 TA", "6", "28", "Fumée"}, {Def_Machine(3).nom, CStr(Def_Machine(3).Adresse), CStr(Def_Machine(3).cran), Def_Machine(3).Fonc(5)})
                     Assert.Equal({6, 96, 128, 176, 0}, {Convoi(3).Adresse, Convoi(3).Vitesse, Convoi(3).fonct_1, Convoi(3).fonct_2, Convoi(3).fonct_3})
+                    Assert.Equal({True, True, True}, {Fenetre.Mnu_Modifier.Enabled, Fenetre.Mnu_Nouvelle_Machine.Enabled, Fenetre.Mnu_Supprimer_Machine.Enabled})
                     Fenetre.Close()
                 End Sub)
     End Sub
 
     <Fact>
-    Public Sub Quitter_coupe_la_voie_et_reecrit_le_fichier_machines()
+    Public Sub Supprimer_une_machine_garde_la_vitesse_de_chaque_panneau()
+        Demarre()
+        Dim Fenetre As Frm_Machines = Nothing
+        Dim Avant As Integer() = Nothing
+        Sur_IHM(Sub()
+                    Dim Num As Byte
+                    Creation_panneau_commande(0, Num, 0, 0)
+                    For Each Panneau_Machine_Barre As Integer() In {New Integer() {1, 1, 77}, New Integer() {2, 2, 4}}
+                        Dim Panneau As Frm_Panneau_Commande_DCC = Feuilles_Commande(Panneau_Machine_Barre(0))
+                        Panneau.Btn_Sel.PerformClick()
+                        Panneau.Liste_Machine.SelectedIndex = Panneau_Machine_Barre(1)
+                        Panneau.Vsb_Reg_Vitesse.Value = Panneau_Machine_Barre(2)
+                    Next
+                    Avant = {Convoi(2).Vitesse, Convoi(3).Vitesse}
+                    Fenetre = WindowsApplication1.My.MyProject.Forms.Frm_Machines
+                    Fenetre.Show()
+                    Fenetre.Mnu_Supprimer_Machine.PerformClick()
+                End Sub)
+        Avec_Boites(Sub() Fenetre.Lst_Liste_Machine.SelectedIndex = 0, "Yes")
+        Sur_IHM(Sub()
+                    Assert.Equal({"CC 72000", "030 T"}, {Def_Machine(1).nom, Def_Machine(2).nom})
+                    Assert.Equal(Avant, {Convoi(1).Vitesse, Convoi(2).Vitesse})
+                    Fenetre.Close()
+                End Sub)
+    End Sub
+
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub Quitter_coupe_la_voie_et_reecrit_le_fichier_machines(ByVal Port_Ouvert As Boolean)
         Demarre()
         Dim Fichier As String = Path.Combine(Dossier, "Machines", "Def_Machines.CFG")
-        Sur_IHM(Sub() Demarre_Emission_Trame())
+        Sur_IHM(Sub()
+                    If Port_Ouvert Then Demarre_Emission_Trame() Else Frm_Commande_DCC.MScomm1.Close()
+                End Sub)
         Dim Depuis As Integer = Journal_Sprog().Length
         Assert.Empty(Avec_Boites(Sub() Quitte_Sauve()))
-        Assert.True(Sprog_Affiche(Depuis, "Voie coupée"))
+        If Port_Ouvert Then Assert.True(Sprog_Affiche(Depuis, "Voie coupée"))
         Sur_IHM(Sub() Assert.False(Frm_Commande_DCC.MScomm1.IsOpen))
         ' The old nine-line machine is now written in the comma format.
         Assert.Contains("030 T" & vbLf & "200" & vbLf & "Feux,,,,", File.ReadAllText(Fichier).Replace(vbCrLf, vbLf))
