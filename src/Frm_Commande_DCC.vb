@@ -614,6 +614,8 @@ Fin:
 
             Call Sauve_Machine(Fichier_Cfg)
 
+            If Mnu_Fichier_Traces_Emission.Checked Then Mnu_Fichier_Traces_Emission.PerformClick()
+            If Mnu_Fichier_Traces_Convoi.Checked Then Mnu_Fichier_Traces_Convoi.PerformClick()
             FileClose(1)
             ReDim Convoi(1)
 

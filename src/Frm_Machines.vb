@@ -345,10 +345,10 @@ L0:
                 MsgBox(msg, Des, "Vérification de l'adresse")
 
                 txt = ""
-                ' Asks again until the start is between 1 and 16361; Cancel or an empty answer
+                ' Asks again until the start is between 1 and 10240; Cancel or an empty answer
                 ' returns with the address box empty.
-                Do While Val(txt) = 0 Or Val(txt) > 16361
-                    msg = "Donner l'adresse de début de recherche" & vbLf & vbCr & "           (De 1 à 16 361)"
+                Do While Val(txt) = 0 Or Val(txt) > 10240
+                    msg = "Donner l'adresse de début de recherche" & vbLf & vbCr & "           (De 1 à 10 240)"
                     Titre = "Recherche d'une adrersse libre"
                     txt = InputBox(msg, Titre)
                     If txt = "" Then
@@ -362,10 +362,10 @@ L0:
                 Dim Num_test As Integer
                 Dim Adr_test As Integer
                 Txt_Fin = ""
-                ' The end must lie between the start and 16361; with a start of 100, an answer of
+                ' The end must lie between the start and 10240; with a start of 100, an answer of
                 ' 50 or 20000 asks again.
-                Do While Val(Txt_Fin) < Val(txt) Or Val(Txt_Fin) > 16361
-                    msg = "Donner l'adresse de fin de recherche" & vbLf & vbCr & "           (De " & txt & "  à 16 361)"
+                Do While Val(Txt_Fin) < Val(txt) Or Val(Txt_Fin) > 10240
+                    msg = "Donner l'adresse de fin de recherche" & vbLf & vbCr & "           (De " & txt & "  à 10 240)"
                     Titre = "Recherche d'une adrersse libre"
                     Txt_Fin = InputBox(msg, Titre)
                     If Txt_Fin = "" Then
@@ -603,6 +603,9 @@ L0:
             Exit Sub
         End If
         Txt_Chemin.Text = Fenetre_photo.FileName
+        ' The photo shown before is disposed, releasing its file.
+        If Pic_Photo_Loco.Image IsNot Nothing Then Pic_Photo_Loco.Image.Dispose()
+        Pic_Photo_Loco.Image = Nothing
         Pic_Photo_Loco.Image = Image.FromFile(Txt_Chemin.Text)
 
 
@@ -864,7 +867,7 @@ L0:
 
             Call Invalide_Txt_de_Saisie()
             Fonction_Menu = ""
-            Mnu_Fin_Saisie.Enabled = True
+            Mnu_Modifier.Enabled = True
             Mnu_Nouvelle_Machine.Enabled = True
             Mnu_Supprimer_Machine.Enabled = True
             Mnu_Fin_Saisie.Enabled = True

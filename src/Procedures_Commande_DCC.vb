@@ -381,10 +381,10 @@ gestion_err:
                 Messages_Trace(1, Sub1, Lib1)
             End If
             Frm_Commande_DCC.MScomm1.Read(optional_data_buffer, 0, Nb_Lu)
-            For iIndex As Integer = 0 To Nb_Lu
+            For iIndex As Integer = 0 To Nb_Lu - 1
                 hexa_string = hexa_string & " " & optional_data_buffer(iIndex)
             Next iIndex
-            For iIndex As Integer = 0 To Nb_Lu
+            For iIndex As Integer = 0 To Nb_Lu - 1
                 ascii_string = ascii_string & Chr(optional_data_buffer(iIndex))
             Next iIndex
             If Active_Trace_Emission > 3 Then
@@ -693,6 +693,7 @@ gestion_err:
                 Lib2 = "Fin emission"
                 Messages_Trace(1, Lib1, Lib2)
             End If
+            My.Application.DoEvents()
         Loop
         Exit Sub
 gestion_err:
