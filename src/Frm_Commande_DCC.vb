@@ -391,11 +391,11 @@ fichier_non_present:
         titre = "DEFINITION DE L'APPLICATION DE PROGRAMMATION"
         MsgBox(texte, style, titre)
         Mnu_Configuration.Enabled = True
-        ' The port was closed for the tool: Démarrer reopens it.
-        Btn_Demarrer.Visible = True
         Programme_Config = ""
         Fonction = Fonction_origine
 Fin:
+        ' No tool was started: Démarrer comes back, and reopens the port if it was closed for it.
+        Btn_Demarrer.Visible = True
 
 
     End Sub

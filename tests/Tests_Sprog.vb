@@ -107,16 +107,22 @@ Public Class Tests_Sprog
         Panneau_arrive_au_SPROG(0, Sub(Panneau) Panneau.Vsb_Reg_Vitesse.Value = 16, "Adresse 3: vitesse 12 avant (28 crans)")
     End Sub
 
-    <Fact>
-    Public Sub Programmation_decodeur_introuvable_rend_Demarrer()
+    ''' <summary>
+    ''' With no program given (its question is answered No) or a missing one, Démarrer comes back
+    ''' and powers the track.
+    ''' </summary>
+    <Theory>
+    <InlineData("", "PROGRAMMATION DES DECODEURS DCC")>
+    <InlineData("absent", "CENTRE DE PROGRAMMATION DCC")>
+    Public Sub Programmation_decodeur_impossible_rend_Demarrer(ByVal Programme As String, ByVal Premiere_Boite As String)
         Demarre()
         Dim Depuis As Integer = Journal_Sprog().Length
         Dim Boites As List(Of String) = Avec_Boites(Sub()
-                                                        Programme_Config = Path.Combine(Dossier, "absent")
+                                                        Programme_Config = If(Programme = "", "", Path.Combine(Dossier, Programme))
                                                         Frm_Commande_DCC.Mnu_Configuration_Programmation.PerformClick()
                                                         Frm_Commande_DCC.Btn_Demarrer.PerformClick()
                                                     End Sub)
-        Assert.Equal({"CENTRE DE PROGRAMMATION DCC", "DEFINITION DE L'APPLICATION DE PROGRAMMATION"}, Boites)
+        Assert.Equal(Premiere_Boite, Boites(0))
         Assert.True(Sprog_Affiche(Depuis, "Voie alimentée"), Journal_Sprog().Substring(Depuis))
         Sur_IHM(Sub() Fin_emission_trames())
     End Sub
