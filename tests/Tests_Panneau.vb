@@ -34,7 +34,7 @@ Public Class Tests_Panneau
     End Sub
 
     <Fact>
-    Public Sub Panneau_sans_selection_ou_photo_illisible_reste_commandable()
+    Public Sub Panneau_sans_selection_ou_photo_illisible_laisse_les_panneaux_commander()
         Demarre()
         Dim Photo As String = Path.Combine(Dossier, "texte.png")
         File.WriteAllText(Photo, "pas une image")
@@ -44,15 +44,18 @@ Public Class Tests_Panneau
                     Panneau.Btn_Sel.PerformClick()
                     Panneau.Liste_Machine.SelectedIndex = 1
                     Def_Machine(3).Chemin_Photo = Photo
+                    Dim Num As Byte
+                    Creation_panneau_commande(0, Num, 0, 0)
+                    Feuilles_Commande(2).Btn_Sel.PerformClick()
                 End Sub)
         ' A list with no selection (as Sel leaves it once emptied) keeps the panel's machine.
         Assert.Empty(Avec_Boites(Sub() Panneau.Liste_Machine.SelectedIndex = -1))
         Sur_IHM(Sub() Assert.Equal({"2", "1"}, {Panneau.Lbl_Num_Machine.Text, CStr(Def_Machine(2).Num_control)}))
-        ' A photo that is no image stops the loading with a box, and the bar still drives 030 T.
-        Assert.Single(Avec_Boites(Sub() Panneau.Liste_Machine.SelectedIndex = 2))
+        ' On panel 2 a photo that is no image stops the loading with a box; panel 1 still drives.
+        Assert.Single(Avec_Boites(Sub() Feuilles_Commande(2).Liste_Machine.SelectedIndex = 2))
         Sur_IHM(Sub()
-                    Panneau.Vsb_Reg_Vitesse.Value = 4
-                    Assert.Equal({"10", "3"}, {Panneau.Lbl_Aff_Vitesse.Text, CStr(Modif)})
+                    Panneau.Vsb_Reg_Vitesse.Value = 77
+                    Assert.Equal({"50", "2"}, {Panneau.Lbl_Aff_Vitesse.Text, CStr(Modif)})
                 End Sub)
     End Sub
 
