@@ -854,13 +854,13 @@ L0:
 
         Call Valide_Txt_de_Saisie()
 
-        ' 10000 is the cap on the number of machines; 64 below is the information icon style.
+        ' 10000 is the cap on the number of machines.
         If Nb_Machine = 10000 Then
             Dim msg As String
             Dim SS_RESP2 As Byte
             Dim txt As String
 
-            SS_RESP2 = 64
+            SS_RESP2 = vbInformation
             msg = "Le nombre de machines possibles maximum est atteint."
             txt = "ERREUR"
             MsgBox(msg, SS_RESP2, txt)

@@ -90,16 +90,15 @@ Public Class Frm_Panneau_Commande_DCC
             ' 200 into it when a machine leaves a panel. Panel 13 never gets the question.
             If Num_control <> 100 And Num_control <> 200 _
               And Numero_commande <> 13 Then
-                ' Style 36 is Yes/No buttons with a question icon.
                 Reponse = MsgBox("La machine sélectionnée est déjà affectée au tableau commande" & _
-                Str(Num_control) & vbCr & vbCr & "Souhaitez vous changer de panneau de contrôle ?", 36, "Erreur de séléction")
+                Str(Num_control) & vbCr & vbCr & "Souhaitez vous changer de panneau de contrôle ?", vbYesNo + vbQuestion, "Erreur de séléction")
 
-                ' 6 is Yes: the other panel is released and the machine is taken here. 7 is No:
-                ' the sub leaves before anything has changed.
+                ' Yes: the other panel is released and the machine is taken here. No: the sub
+                ' leaves before anything has changed.
                 Select Case Reponse
-                    Case 6
+                    Case vbYes
                         Call Lib_panneau_Commande(Num_control)
-                    Case 7
+                    Case vbNo
                         Exit Sub
                 End Select
             End If
@@ -498,14 +497,14 @@ Public Class Frm_Panneau_Commande_DCC
 ' 53 is file not found, raised by Image.FromFile when the photo path does not exist.
 ERREUR: Select Case Err.Number
             Case 53
-                MsgBox("La photo de la machine est introuvable. Allez dans 'Configuration - Machine- Modifier pour mettre à jour le fichier de configuration", 48, "ERREUR DE CONFIGURATION")
+                MsgBox("La photo de la machine est introuvable. Allez dans 'Configuration - Machine- Modifier pour mettre à jour le fichier de configuration", vbExclamation, "ERREUR DE CONFIGURATION")
                 If Active_Trace_Erreur = 1 Then Messages_Trace(2, "Panneau_Commande Sub Liste_Machine_Click : ", "La photo de la machine est introuvable. " & Err.Description & " " & Err.Number)
                 Resume Next
         End Select
 
         ' Loading stops here, so the speed bars and direction buttons of every panel send again.
         Charge = False
-        MsgBox(Err.Description & " dans Panneau_Commande Liste_machine", 48, "ERREUR " & Err.Number)
+        MsgBox(Err.Description & " dans Panneau_Commande Liste_machine", vbExclamation, "ERREUR " & Err.Number)
         ' This is the same as testing Err.Number = 9, subscript out of range. In that case the
         ' panel is disposed.
         If "ERREUR " & Err.Number = "ERREUR 9" Then Me.Dispose()

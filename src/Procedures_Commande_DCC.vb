@@ -199,7 +199,7 @@ Module Procedures_Commande_DCC
             Message = "Port de commande DCC non trouvé" & _
                         Chr(10) & Chr(13)
             Message = Message & "Vérifier les raccordements"
-            Msg_Style1 = 64
+            Msg_Style1 = vbInformation
             Titre1 = "RECHERCHE PORT DE COMMANDE DCC"
             MsgBox(Message, Msg_Style1, Titre1)
             Sub1 = "Procedures_Commande_DCC. " _
@@ -216,7 +216,7 @@ ERR_cherche_com:
         Lib2 = Err.Description
         Num_Err = Err.Number
         If Err.Number = 8005 Then
-            MsgBox("Le port est déjà utilisé", 16, "Recherche Port DCC")
+            MsgBox("Le port est déjà utilisé", vbCritical, "Recherche Port DCC")
             Resume Next
         End If
         Frm_Commande_DCC.MScomm1.Close()
@@ -306,7 +306,7 @@ gestion_err:
         Titre1 = "ERREUR"
         Select Case Err.Number
             Case 8005
-                Msg_Style1 = 48
+                Msg_Style1 = vbExclamation
                 Lib2 = "Vous devez arrêter Prolok pour démarrer"
                 MsgBox(Lib2, Msg_Style1, Titre1)
                 If Active_Trace_Erreur = 1 Then
@@ -319,7 +319,7 @@ gestion_err:
                 Resume
             Case Else
         End Select
-        Msg_Style1 = 64
+        Msg_Style1 = vbInformation
         Lib2 = Err.Description & " dans Commande_DCC_et_circuit Sub Demarre"
         Lib3 = Chr(13) + "Virifier la connexion du port série et relancer le programme"
         Lib1 = Lib2 + Lib3
@@ -588,7 +588,7 @@ gestion_err:
         Loop
         Exit Sub
 gestion_err:
-        Msg_Style = 64
+        Msg_Style = vbInformation
         Lib2 = Err.Description & " dans Sub Emission_Trame"
         Lib3 = Chr(13) & "Vérifiez le raccodement du port série et redémarrer le programme."
         Lib1 = Lib2 & Lib3
@@ -697,7 +697,7 @@ gestion_err:
         Loop
         Exit Sub
 gestion_err:
-        Msg_Style = 64
+        Msg_Style = vbInformation
         Lib2 = Err.Description & " dans Sub Emission_Trame"
         Lib3 = Chr(13) & "Vérifiez le raccodement du port série et redémarrer le programme."
         Lib1 = Lib2 & Lib3
@@ -902,7 +902,7 @@ gestion_err:
         Frm_Commande_DCC.Mnu_Panneau_commande.PerformClick()
         If Num_Port = 0 Then
             'SI port non sélectionné 
-            Msg_Style1 = 64
+            Msg_Style1 = vbInformation
             Lib1 = "Erreur lors de l'ouverture du port de communication." + Chr(13)
             Lib2 = Lib1 + " Vérifiez que le câble USB est bien branché et que le SPROG est sous tension"
             MsgBox(Lib2, Msg_Style1, "INITIALISATION")
@@ -910,16 +910,15 @@ gestion_err:
         End If
         Fonction = "Mode commande"
         Exit Sub
-' MsgBox styles: 16 is critical, 36 is a question with Yes/No, 48 is exclamation and 64 is
-' information. A reply of 6 is Yes. Error 53 means file not found and 76 path not found.
+' Error 53 means file not found and 76 path not found.
 gestion_err1:
         Select Case Err.Number
             Case 53
                 If Num_Fichier = 1 Then
-                    Msg_Style1 = 36
+                    Msg_Style1 = vbYesNo + vbQuestion
                     Lib1 = "Le fichier d'initialisation est introuvable, " + Chr(13) + "est-ce une nouvelle installation ?"
                     Rep = MsgBox(Lib1, Msg_Style1, "INITIALISATION")
-                    If Rep = 6 Then
+                    If Rep = vbYes Then
                         'Creation du dossier Machines dans le repertoire de configuration
                         MkDir(Rep_Demarrage + "\Machines")
                         MkDir(Rep_Demarrage + "\Machines\Photos_Machines")
@@ -954,7 +953,7 @@ gestion_err1:
                     Resume
                 End If
             Case 8002
-                Msg_Style1 = 48
+                Msg_Style1 = vbExclamation
                 Lib1 = Err.Description & Chr(13) & "Sélectionnez un autre port COM"
                 Titre1 = "ERREUR " & CStr(Err.Number)
                 MsgBox(Lib1, Msg_Style1, Titre1)
@@ -963,7 +962,7 @@ gestion_err1:
                 Messages_Trace(2, Lib1, Lib2)
                 Resume Next
             Case Else
-                Msg_Style1 = 64
+                Msg_Style1 = vbInformation
                 Lib1 = Err.Description & " " & "Procédure_Commande_Circuit. " _
                 & "Sub Main"
                 Titre1 = "ERREUR  " + CStr(Err.Number)
@@ -1013,7 +1012,7 @@ gestion_err1:
 ' carries on.
 traite_ERR:
         Lib3 = Msg_Origine & Chr(13) & Chr(10) & Msg
-        MsgBox(Lib3, 16, "ERREUR")
+        MsgBox(Lib3, vbCritical, "ERREUR")
         Resume Next
     End Sub
 
@@ -1690,7 +1689,7 @@ traite_ERR:
 
 ' On failure file 2 stays closed, so later Messages_Trace calls to it show their own error box.
 ERR_Ouvre_Erreur:
-        Msg_Style = 64
+        Msg_Style = vbInformation
         Msg = Err.Description & "  dans Procédures_Commande_Circuit Sub Ouverture_Fichier_Erreurs"
         Titre = "ERREUR  " & CStr(Err.Number)
         MsgBox(Msg, Msg_Style, Titre)
@@ -2086,7 +2085,7 @@ charge_Def_Machine_err:
                 If Fois = 1 Then
                     Exit Sub
                 End If
-                Msg_Style1 = 48
+                Msg_Style1 = vbExclamation
                 Lib1 = "Le fichier de configuration des machines est introuvable, sélectionnez le répertoire du fichier Def_Machines.cfg"
                 MsgBox(Lib1, Msg_Style1, "Initialisation")
                 Lib1 = "Fichier de configuration des machines est introuvable. " _
@@ -2095,7 +2094,7 @@ charge_Def_Machine_err:
                 Fichier = Fichier_Cfg
                 Fois = 1
                 If Fichier_Cfg = "" Then
-                    Msg_Style1 = 16
+                    Msg_Style1 = vbCritical
                     Lib1 = "Aucun fichier sélectionné, fonctionnement impossible"
                     Titre1 = "Erreur de sélection de fichier"
                     MsgBox(Lib1, Msg_Style1, Titre1)
@@ -2109,7 +2108,7 @@ charge_Def_Machine_err:
             ' Error 75 is a path or file access error. Loading stops, keeping only the machines
             ' read so far.
             Case 75
-                Msg_Style1 = 16
+                Msg_Style1 = vbCritical
                 Lib1 = "Aucun fichier sélectionné, fonctionnement impossible"
                 Titre1 = "Erreur de sélection de fichier."
                 MsgBox(Lib1, Msg_Style1, Titre1)
@@ -2118,7 +2117,7 @@ charge_Def_Machine_err:
                 Messages_Trace(2, Sub1, Lib1)
                 Exit Sub
         End Select
-        Msg_Style1 = 64
+        Msg_Style1 = vbInformation
         Titre1 = "ERREUR  " & CStr(Err.Number)
         MsgBox(Lib1, Msg_Style1, Titre1)
 
@@ -2138,11 +2137,11 @@ charge_Def_Machine_err:
         Dim Lib1 As String
         Dim Reponse1 As Byte
         If Enreg = 1 Then
-            Msg_Style1 = 36
+            Msg_Style1 = vbYesNo + vbQuestion
             Titre1 = "ENREGISTREMENT DU FICHIER DE CONFIGRATION"
             Lib1 = "La configuration a été modifiée voulez vous la remplacer"
             Reponse1 = MsgBox(Lib1, Msg_Style1, Titre1)
-            If Reponse1 = 6 Then
+            If Reponse1 = vbYes Then
                 ' File 3 may still be open for input from Main, so it is closed before being
                 ' reopened for output.
                 FileClose(3)
@@ -2236,11 +2235,11 @@ charge_Def_Machine_err:
             FileOpen(5, Fichier_cfg, OpenMode.Input)
             If LOF(5) > 0 Then
                 FileClose(5)
-                Msg_Style1 = 36
+                Msg_Style1 = vbYesNo + vbQuestion
                 Lib1 = "Un fichier Def_Machines.cfg existe déjà voulez vous le remplacer"
                 Titre1 = "ENREGISTREMENT DU FICHIER Def_Machines"
                 Reponse1 = MsgBox(Lib1, Msg_Style1, Titre1)
-                If Reponse1 = 6 Then
+                If Reponse1 = vbYes Then
                     FileOpen(5, Fichier_cfg, OpenMode.Output)
                     FileClose(5)
                     Exit Sub
@@ -2251,7 +2250,7 @@ charge_Def_Machine_err:
         Exit Sub
 
 Sauve_Machine_err:
-        Msg_Style1 = 64
+        Msg_Style1 = vbInformation
         Lib1 = Err.Description & "  dans Procédures_Commande_Circuit Sub Sauve_machine"
         Titre1 = "ERREUR  " & CStr(Err.Number)
         MsgBox(Lib1, Msg_Style1, Titre1)

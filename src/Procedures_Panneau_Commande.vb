@@ -150,7 +150,7 @@ Module Procedures_Panneau_Commande
 
         ' With no machine configured, no panel is created and Num is left unchanged.
         If Nb_Machine = 0 Then ' teste si machine configurée
-            Style = 16
+            Style = vbCritical
             Titre = "OUVERTURE D'UN PANNEAU DE COMMANDE"
             Msg = "Aucune machine existante."
             MsgBox(Msg, Style, Titre)
@@ -173,9 +173,8 @@ Module Procedures_Panneau_Commande
                 Num = N ' retourne le panneau de commande attribué
                 Exit Sub
             Else
-                ' Style 36 is a question icon with Yes/No buttons. Yes goes on to search for a
-                ' free panel, and No returns Num = 0.
-                Style = 36
+                ' Yes goes on to search for a free panel, and No returns Num = 0.
+                Style = vbYesNo + vbQuestion
                 Titre = "OUVERTURE D'UN PANNEAU DE COMMANDE"
                 Msg = "Le panneau de commande est déjà utilisé."
                 Msg = Msg & vbCr & "Voulez-vous chercher un panneau disponible" & " ,"
@@ -223,7 +222,7 @@ Module Procedures_Panneau_Commande
                         Exit Sub
                     End If
                 Next
-                Style = 64
+                Style = vbInformation
                 Titre = "CREATION PANNEAU DE COMMANDE"
                 Msg = "Plus de panneau de commande disponible"
                 MsgBox(Msg, Style, Titre) ' les 12 panneaux de commande  utilises
