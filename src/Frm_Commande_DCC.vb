@@ -82,7 +82,7 @@ Partial Public Class Frm_Commande_DCC
         End If
 
         ' GetProcessesByName takes the name without the .exe extension.
-        processes = Process.GetProcessesByName("" & prolok & "").Length
+        processes = Process.GetProcessesByName(prolok).Length
 
         If processes > 0 Then Exit Sub
         ' The launch handler closed the port so the tool could use it, so it has to be reopened
@@ -509,7 +509,7 @@ Fin:
             ' Modif 30/10/13 pas de sauvegarde du fichier
         Else
 
-            Fichier_Cfg = "" & Chemin_fichier
+            Fichier_Cfg = Chemin_fichier
             Call Sauve_Machine(Fichier_Cfg)
             Enreg = 1
 

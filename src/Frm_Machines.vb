@@ -62,7 +62,7 @@ Public Class Frm_Machines
         Dim Des As String
 
 
-        sel_item = Val(Lst_Liste_Machine.SelectedIndex)
+        sel_item = Lst_Liste_Machine.SelectedIndex
 
         'Sel_Item car les Item commencent à zero
         num_item = sel_item + 1
@@ -74,8 +74,8 @@ Public Class Frm_Machines
         End If
 
         If Fonction_Menu = "supprimer" Then
-            Lbl_Num_Machine.Text = CStr(num_item)
-            Txt_Adresse.Text = CStr(Def_Machine(num_item).Adresse)
+            Lbl_Num_Machine.Text = num_item
+            Txt_Adresse.Text = Def_Machine(num_item).Adresse
             Txt_Nom.Text = Def_Machine(num_item).nom
             ' In delete mode the photo is shown before the question so the user sees which machine
             ' will go.
@@ -85,7 +85,7 @@ Public Class Frm_Machines
             txt = "Etes-vous sur de vouloir supprimer la machine " & Def_Machine(num_item).nom
 
             ' Cancel and No both leave the list untouched and only reset the menus.
-            SS_RESP2 = MsgBox(txt, CInt(Des), "Suppression d'une machine")
+            SS_RESP2 = MsgBox(txt, Des, "Suppression d'une machine")
 
             Select Case SS_RESP2
                 Case vbCancel
@@ -186,8 +186,8 @@ Public Class Frm_Machines
                     Exit Sub
             End Select
         End If
-        Lbl_Num_Machine.Text = CStr(num_item)
-        Txt_Adresse.Text = CStr(Def_Machine(num_item).Adresse)
+        Lbl_Num_Machine.Text = num_item
+        Txt_Adresse.Text = Def_Machine(num_item).Adresse
         Txt_Nom.Text = Def_Machine(num_item).nom
         Txt_Chemin.Text = Def_Machine(num_item).Chemin_Photo
         Pic_Photo_Loco.Image = Image.FromFile(Txt_Chemin.Text)
@@ -260,7 +260,7 @@ L0:
                 Des = vbOKOnly + vbExclamation
                 txt = "La photo de la machine est introuvable. Allez à 'Chercher le chemin d'accès à la photo'"
 
-                MsgBox(txt, CInt(Des), "Erreur de configuration")
+                MsgBox(txt, Des, "Erreur de configuration")
                 If Active_Trace_Erreur = 1 Then
                     Des = "Frm_Machine Sub Lst_Liste_Machine_Click : "
                     Call Messages_Trace(2, Des, txt)
@@ -272,7 +272,7 @@ L0:
                 Des = vbOKOnly + vbExclamation
                 txt = "La photo de la machine est introuvable. Allez à 'Chercher le chemin d'accès à la photo'"
 
-                MsgBox(txt, CInt(Des), "Erreur de configuration")
+                MsgBox(txt, Des, "Erreur de configuration")
                 If Active_Trace_Erreur = 1 Then
                     Des = "Frm_Machine Sub Lst_Liste_Machine_Click : "
                     Call Messages_Trace(2, Des, txt)
@@ -283,7 +283,7 @@ L0:
                 Des = vbOKOnly + vbExclamation
                 txt = Err.Description & " dans Machine Liste_machine"
                 Dim Titre As String = "ERREUR " & Err.Number
-                MsgBox(txt, CInt(Des), Titre)
+                MsgBox(txt, Des, Titre)
                 If Active_Trace_Erreur = 1 Then
                     Des = "Frm_Machine Sub Lst_Liste_Machine_Click : "
 
@@ -620,7 +620,7 @@ L0:
         Dim Des As Integer
         ' Lbl_Num_Machine was set by the list selection or by Mnu_Nouvelle_Machine_Click; Val
         ' skips the leading space Str adds.
-        num_item = CInt(Val(Lbl_Num_Machine.Text))
+        num_item = Val(Lbl_Num_Machine.Text)
 
         txt = "VERIFICATION DE LA SAISIE"
         If Txt_Adresse.Text = "" Then
@@ -674,7 +674,7 @@ L0:
 
             Dim rep As Integer
 
-            rep = CInt(MsgBox(Msg, Des, txt))
+            rep = MsgBox(Msg, Des, txt)
             If rep <> vbYes Then
                 Exit Sub
             End If
@@ -694,7 +694,7 @@ L0:
         End If
 
         With Def_Machine(num_item)
-            .Adresse = CInt(Val(Txt_Adresse.Text))
+            .Adresse = Val(Txt_Adresse.Text)
             .nom = Txt_Nom.Text
             .Chemin_Photo = Txt_Chemin.Text
             .cran = Cran
@@ -810,7 +810,7 @@ L0:
             Dim NUM_item As Integer
             ' As for the name, a new machine passes 0, so every existing record is compared.
             NUM_item = Lst_Liste_Machine.SelectedIndex + 1
-            Call Verification_Adresse(CInt(Val(Txt_Adresse.Text)), NUM_item)
+            Call Verification_Adresse(Val(Txt_Adresse.Text), NUM_item)
         End If
     End Sub
     Private Sub Txt_Adresse_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Txt_Adresse.LostFocus
@@ -818,7 +818,7 @@ L0:
             Dim NUM_item As Integer
             NUM_item = Lst_Liste_Machine.SelectedIndex + 1
 
-            Call Verification_Adresse(CInt(Val(Txt_Adresse.Text)), NUM_item)
+            Call Verification_Adresse(Val(Txt_Adresse.Text), NUM_item)
         End If
     End Sub
     Private Sub Txt_Adresse_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Txt_Adresse.TextChanged

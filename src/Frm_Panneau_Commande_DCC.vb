@@ -147,7 +147,7 @@ Public Class Frm_Panneau_Commande_DCC
         End If '        (debut 04 11 08)
 
         ' Every read of Oct below follows a Traduction of the value being decoded.
-        Traduction((Convoi(Nouveau_num_machine).Vitesse))
+        Traduction(Convoi(Nouveau_num_machine).Vitesse)
 
         Validation = 0
         Select Case num_pce 'valeur de cran machine sélectionnée
@@ -505,9 +505,8 @@ ERREUR: Select Case Err.Number
         ' Loading stops here, so the speed bars and direction buttons of every panel send again.
         Charge = False
         MsgBox(Err.Description & " dans Panneau_Commande Liste_machine", vbExclamation, "ERREUR " & Err.Number)
-        ' This is the same as testing Err.Number = 9, subscript out of range. In that case the
-        ' panel is disposed.
-        If "ERREUR " & Err.Number = "ERREUR 9" Then Me.Dispose()
+        ' Error 9, subscript out of range, disposes the panel.
+        If Err.Number = 9 Then Me.Dispose()
         Messages_Trace(2, Me.Text, Err.Description & " " & Err.Number)
 
 
