@@ -11,7 +11,6 @@ Public Class Frm_Panneau_Commande_DCC
         ' The Feuilles_Commande slot is cleared only if it is still set. The stored form's Tag is
         ' emptied before the slot is released.
         Dim Numero_commande As Integer = Val(Tag)
-        Dim Sauvegarde_chaine As String
         Dim Num As Integer
 
         If Feuilles_Commande(Numero_commande) Is Nothing Then
@@ -613,10 +612,6 @@ ERREUR: Select Case Err.Number
 
         cran = Def_Machine(Num).cran
         Vsb_Reg_Vitesse.Value = cran
-
-    End Sub
-
-    Private Sub CheckBox24_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
     End Sub
 

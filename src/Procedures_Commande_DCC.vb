@@ -221,7 +221,6 @@ ERR_cherche_com:
         End If
         Frm_Commande_DCC.MScomm1.Close()
         Resume Next
-        Resume Next
     End Sub
 
 

@@ -1,5 +1,4 @@
 Module Procedures_Panneau_Commande
-    Dim DoEvents
     Public Sub Affiche_Fonction(ByVal Num_Panneau As Integer, ByVal Num_Fonc As Integer, ByVal Etat As Integer) ' affiche l'état actif d'une fonction 
         ' Only the first check box whose Tag matches Num_Fonc is updated. If no tag matches,
         ' nothing changes.
