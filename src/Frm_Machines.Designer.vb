@@ -69,7 +69,7 @@ Partial Class Frm_Machines
         Me.Txt_F10 = New System.Windows.Forms.TextBox()
         Me.Lbl_F10 = New System.Windows.Forms.Label()
         Me.Txt_F11 = New System.Windows.Forms.TextBox()
-        Me.Lbl_11 = New System.Windows.Forms.Label()
+        Me.Lbl_F11 = New System.Windows.Forms.Label()
         Me.Txt_F12 = New System.Windows.Forms.TextBox()
         Me.Lbl_F12 = New System.Windows.Forms.Label()
         Me.Txt_F13 = New System.Windows.Forms.TextBox()
@@ -574,15 +574,15 @@ Partial Class Frm_Machines
         Me.Txt_F11.Size = New System.Drawing.Size(87, 21)
         Me.Txt_F11.TabIndex = 44
         '
-        'Lbl_11
+        'Lbl_F11
         '
-        Me.Lbl_11.AutoSize = True
-        Me.Lbl_11.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Lbl_11.Location = New System.Drawing.Point(421, 369)
-        Me.Lbl_11.Name = "Lbl_11"
-        Me.Lbl_11.Size = New System.Drawing.Size(94, 15)
-        Me.Lbl_11.TabIndex = 43
-        Me.Lbl_11.Text = "Fonction F11:"
+        Me.Lbl_F11.AutoSize = True
+        Me.Lbl_F11.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Lbl_F11.Location = New System.Drawing.Point(421, 369)
+        Me.Lbl_F11.Name = "Lbl_F11"
+        Me.Lbl_F11.Size = New System.Drawing.Size(94, 15)
+        Me.Lbl_F11.TabIndex = 43
+        Me.Lbl_F11.Text = "Fonction F11:"
         '
         'Txt_F12
         '
@@ -965,7 +965,7 @@ Partial Class Frm_Machines
         Me.Controls.Add(Me.Txt_F12)
         Me.Controls.Add(Me.Lbl_F12)
         Me.Controls.Add(Me.Txt_F11)
-        Me.Controls.Add(Me.Lbl_11)
+        Me.Controls.Add(Me.Lbl_F11)
         Me.Controls.Add(Me.Txt_F10)
         Me.Controls.Add(Me.Lbl_F10)
         Me.Controls.Add(Me.Txt_F9)
@@ -1067,7 +1067,7 @@ Partial Class Frm_Machines
     Friend WithEvents Txt_F10 As System.Windows.Forms.TextBox
     Friend WithEvents Lbl_F10 As System.Windows.Forms.Label
     Friend WithEvents Txt_F11 As System.Windows.Forms.TextBox
-    Friend WithEvents Lbl_11 As System.Windows.Forms.Label
+    Friend WithEvents Lbl_F11 As System.Windows.Forms.Label
     Friend WithEvents Txt_F12 As System.Windows.Forms.TextBox
     Friend WithEvents Lbl_F12 As System.Windows.Forms.Label
     Friend WithEvents Txt_F13 As System.Windows.Forms.TextBox

@@ -49,7 +49,7 @@ Public Class Frm_Machines
         '             GESTION ERREUR
         '*------------------------------------------------------------------------------
 
-        On Error GoTo L0
+        On Error GoTo gestion_err
 
         Dim Num As Integer
         Dim num_item As Integer
@@ -244,7 +244,7 @@ Public Class Frm_Machines
         '*------------------------------------------------------------------------------
         '             GESTION ERREUR
         '*------------------------------------------------------------------------------
-L0:
+gestion_err:
         If Active_Trace_Erreur = 1 Then
             Des = "Frm_Machine Sub Lst_Liste_Machine_Click : "
             txt = Err.Description & " " & Err.Number
