@@ -429,7 +429,6 @@ Fin:
         Dim Trace1 As String
         Dim Trace2 As String
         Dim vitesse As Integer
-        Dim trames(8) As Byte
 
         If Active_Trace_Emission > 0 Then
             Trace1 = "Commande_DCC Test décodeurs. Sub Hsb_Vitesse :"

@@ -1023,7 +1023,6 @@ traite_ERR:
     ''' </summary>
     Public Sub Modif_Fonctions_Active(ByVal Index)
         Dim Fonction_Active(29) As Byte
-        Dim Canal As Byte
         Dim Num_Machine As Integer
 
         If Charge = True Then
@@ -1038,7 +1037,6 @@ traite_ERR:
         Modif = Num_Machine
         ''On indique que cet objet a subi une modification (commande par l'operateur)
         If Feuilles_Commande(Index).Chk_FL.Text <> "" Then
-            Canal = Val(Feuilles_Commande(Index).Chk_FL.Tag)
             If Feuilles_Commande(Index).Chk_FL.Checked Then
                 Fonction_Active(Val(Feuilles_Commande(Index).Chk_FL.Tag)) = 2
             Else
@@ -1046,7 +1044,6 @@ traite_ERR:
             End If
         End If
         If Feuilles_Commande(Index).Chk_F1.Text <> "" Then
-            Canal = Val(Feuilles_Commande(Index).Chk_F1.Tag)
             If Feuilles_Commande(Index).Chk_F1.Checked Then
                 Fonction_Active(Val(Feuilles_Commande(Index).Chk_F1.Tag)) = 2
             Else
